@@ -97,6 +97,9 @@ Public Class form1
     ''' </summary>
     Private Sub RunMain()
         Dim x, y
+        ' Mono raises Load inside the first Visible = True, before the window is mapped; hiding
+        ' first lets Show map it.
+        Me.Hide()
         Me.Show()
         Me.Refresh()
         Do While True
@@ -171,6 +174,8 @@ Public Class form1
         ' Called last because it does not return while the form is open. Any setup placed after it
         ' would run only at close.
         RunMain()
+        ' The form is gone here; ending now keeps Mono from going on to create it.
+        End
         
 	End Sub
     
