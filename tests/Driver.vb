@@ -177,6 +177,13 @@ Module Driver
         Choose(AddressOf App.mnuiPreview.PerformClick, Jpeg(80, 60))
     End Sub
 
+    ''' <summary>Loads a background, draws a region from 100,100 to 300,200 and sets it as the synopsis.</summary>
+    Sub StoreSynopsis()
+        LoadBackground()
+        Drag(App.pcLayout, 100, 100, 300, 200)
+        UI(AddressOf App.mnuiPreviewRegion.PerformClick)
+    End Sub
+
     Function SaveAs() As XmlDocument
         Dim file = TempFile(".xml")
         Dim running = Start(AddressOf App.mnuiXMLSave.PerformClick)

@@ -1,6 +1,5 @@
 Imports System.Diagnostics
 Imports System.Drawing.Imaging
-Imports System.IO
 Imports System.Threading
 
 ''' <summary>One test for each job of the program, run as a user runs it.</summary>
@@ -71,9 +70,7 @@ Public Class JobTests
 
     <Fact>
     Sub ClearOrigins()
-        LoadBackground()
-        Drag(App.pcLayout, 100, 100, 300, 200)
-        UI(AddressOf App.mnuiPreviewRegion.PerformClick)
+        StoreSynopsis()
         UI(AddressOf App.mnuiListRegion.PerformClick)
         UI(AddressOf App.cmnuiClear.PerformClick)
         Assert.Equal("  0,0 W: 0 ", UI(Function() App.stbpSyn.Text))
@@ -84,9 +81,7 @@ Public Class JobTests
 
     <Fact>
     Sub ColourAlphaAndFontSizeColourThePreviewTexts()
-        LoadBackground()
-        Drag(App.pcLayout, 100, 100, 300, 200)
-        UI(AddressOf App.mnuiPreviewRegion.PerformClick)
+        StoreSynopsis()
         PickRed(App.btnInfo)
         UI(Sub() App.trkInfo.Value = 10)
         UI(Sub() App.cmbFont.SelectedItem = "30")
@@ -108,10 +103,8 @@ Public Class JobTests
 
     <Fact>
     Sub SaveAsWritesTheSkin()
-        LoadBackground()
+        StoreSynopsis()
         LoadPreview()
-        Drag(App.pcLayout, 100, 100, 300, 200)
-        UI(AddressOf App.mnuiPreviewRegion.PerformClick)
         ' A list 240 high at font size 22 holds 10.9 lines, written rounded as 11.
         Drag(App.pcLayout, 50, 230, 250, 470)
         UI(AddressOf App.mnuiListRegion.PerformClick)
@@ -141,10 +134,8 @@ Public Class JobTests
 
     <Fact>
     Sub NewResetsTheLayout()
-        LoadBackground()
+        StoreSynopsis()
         LoadPreview()
-        Drag(App.pcLayout, 100, 100, 300, 200)
-        UI(AddressOf App.mnuiPreviewRegion.PerformClick)
         UI(Sub()
                App.btnInfo.BackColor = Color.Red
                App.trkInfo.Value = 10
@@ -178,6 +169,7 @@ Public Class JobTests
             ' Its window opens on top of this one, in the same place.
             WaitFor(Function() Xdo("search", "--onlyvisible", "--name", """" & App.Text & """").Trim().Split().Length = 2)
             Thread.Sleep(1000)
+            ' Project, on the menu bar above the client area, then Exit, its last item.
             Click(App, 21, -9)
             Click(App, 31, 118)
             Assert.True(program.WaitForExit(20000))

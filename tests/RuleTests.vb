@@ -23,9 +23,7 @@ Public Class RuleTests
 
     <Fact>
     Sub SetWithoutADragClearsTheRegion()
-        LoadBackground()
-        Drag(App.pcLayout, 100, 100, 300, 200)
-        UI(AddressOf App.mnuiPreviewRegion.PerformClick)
+        StoreSynopsis()
         UI(AddressOf App.cmnuiList.PerformClick)
         Assert.Equal(1, Field("savedSRS"))
         Assert.Equal(1, Field("savedSRL"))
