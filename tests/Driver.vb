@@ -184,12 +184,17 @@ Module Driver
         UI(AddressOf App.mnuiPreviewRegion.PerformClick)
     End Sub
 
+    ''' <summary>Saves to that file through the command's save dialog; returns the message shown.</summary>
+    Function Save(command As Action, file As String) As String
+        Dim running = Start(command)
+        AnswerFile(file)
+        Save = AnswerMessage()
+        Finish(running)
+    End Function
+
     Function SaveAs() As XmlDocument
         Dim file = TempFile(".xml")
-        Dim running = Start(AddressOf App.mnuiXMLSave.PerformClick)
-        AnswerFile(file)
-        AnswerMessage()
-        Finish(running)
+        Save(AddressOf App.mnuiXMLSave.PerformClick, file)
         Dim skin As New XmlDocument()
         skin.Load(file)
         Return skin

@@ -45,10 +45,7 @@ Public Class RuleTests
         Xdo("key", "Escape")
         Finish(running)
         Dim file = TempFile(".jpg")
-        running = Start(AddressOf App.mnuiThumb.PerformClick)
-        AnswerFile(file)
-        Assert.StartsWith("The following error occurred while trying to save the image", AnswerMessage())
-        Finish(running)
+        Assert.StartsWith("The following error occurred while trying to save the image", Save(AddressOf App.mnuiThumb.PerformClick, file))
         Assert.False(IO.File.Exists(file))
     End Sub
 End Class
