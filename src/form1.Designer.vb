@@ -331,13 +331,13 @@ Partial Class form1
         'mnuiPreviewRegion
         '
         Me.mnuiPreviewRegion.Index = 2
-        Me.mnuiPreviewRegion.Shortcut = System.Windows.Forms.Shortcut.F1
+        Me.mnuiPreviewRegion.Shortcut = System.Windows.Forms.Shortcut.F4
         Me.mnuiPreviewRegion.Text = "Set Synopsis"
         '
         'mnuiListRegion
         '
         Me.mnuiListRegion.Index = 3
-        Me.mnuiListRegion.Shortcut = System.Windows.Forms.Shortcut.F2
+        Me.mnuiListRegion.Shortcut = System.Windows.Forms.Shortcut.F5
         Me.mnuiListRegion.Text = "Set List"
         '
         'mnuiAbout

@@ -96,6 +96,15 @@ Module Driver
         Return text
     End Function
 
+    ''' <summary>
+    ''' Presses the item's shortcut key in form1, handing it to the form as the message loop of
+    ''' Windows does. Run on form1's thread.
+    ''' </summary>
+    Sub Press(item As MenuItem)
+        Const WM_KEYDOWN = &H100
+        App.PreProcessMessage(Message.Create(App.Handle, WM_KEYDOWN, New IntPtr(item.Shortcut), IntPtr.Zero))
+    End Sub
+
     Function Field(name As String) As Integer
         Return GetType(form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(App)
     End Function

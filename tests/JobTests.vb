@@ -27,6 +27,9 @@ Public Class JobTests
         Choose(AddressOf App.cmnuiBackground.PerformClick, Jpeg(320, 240))
         Assert.Equal(New Size(320, 240), UI(Function() App.pcLayout.Image.Size))
         Assert.Equal(New Size(640, 480), UI(Function() App.pcLayout.Size))
+        ' Its shortcut key loads one too.
+        Choose(Sub() Press(App.mnuiBackground), Jpeg(160, 120))
+        Assert.Equal(New Size(160, 120), UI(Function() App.pcLayout.Image.Size))
     End Sub
 
     <Fact>
@@ -57,6 +60,10 @@ Public Class JobTests
         Assert.Equal("  101,101 W: 200 ", UI(Function() App.stbpSyn.Text))
         ' The synopsis texts are drawn inside the region.
         Assert.NotEqual(0, BrightPixels(App.pcLayout, inside))
+        ' So does its shortcut key.
+        Drag(App.pcLayout, 110, 100, 300, 200)
+        UI(Sub() Press(App.mnuiPreviewRegion))
+        Assert.Equal("  111,101 W: 190 ", UI(Function() App.stbpSyn.Text))
     End Sub
 
     <Fact>
@@ -66,6 +73,9 @@ Public Class JobTests
         UI(AddressOf App.mnuiListRegion.PerformClick)
         Assert.Equal("  51,61 ", UI(Function() App.stbpList.Text))
         Assert.Equal(1, Field("savedSRL"))
+        Drag(App.pcLayout, 60, 70, 250, 300)
+        UI(Sub() Press(App.mnuiListRegion))
+        Assert.Equal("  61,71 ", UI(Function() App.stbpList.Text))
     End Sub
 
     <Fact>
@@ -147,6 +157,10 @@ Public Class JobTests
         Assert.Equal(SystemColors.Control, UI(Function() App.btnInfo.BackColor))
         Assert.Equal(255, UI(Function() App.trkInfo.Value))
         Assert.Equal("22", UI(Function() App.cmbFont.SelectedItem))
+        ' Its shortcut key clears the layout too.
+        StoreSynopsis()
+        UI(Sub() Press(App.mnuiNew))
+        Assert.Equal(0, Field("savedSRS"))
     End Sub
 
     <Fact>
