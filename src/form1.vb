@@ -468,6 +468,9 @@ Public Class form1
 			
 			
 		End If
+		penM.Dispose()
+		pen.Dispose()
+		g.Dispose()
 		
 		
 		
@@ -479,7 +482,7 @@ Public Class form1
 
     Private Sub mnuiBackground_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuiBackground.Click
 		
-		Dim workingDir As String
+		Dim workingDir As String = GetSetting("XBMPSkins", "Settings", "WorkingDir")
 		pcLayout.Enabled = True
 
         With odlgImage
@@ -498,7 +501,9 @@ Public Class form1
 				' Image.FromFile keeps the file open while the image is in use.
 				.Width = 640
 				.Height = 480
+				Dim oldImage As Image = .Image
 				.Image = Image.FromFile(odlgImage.FileName)
+				If oldImage IsNot Nothing Then oldImage.Dispose()
                 .SizeMode = PictureBoxSizeMode.Normal
                 .Top = 0
                 .Left = 0
@@ -531,7 +536,7 @@ Public Class form1
         End With
 		End If
 		stbpPicDem.Text = "   " & picPreview.Width & "," & picPreview.Height
-		stbpPicXY.Text = "  " & picPreview.Top & "," & picPreview.Left
+		stbpPicXY.Text = "  " & picPreview.Left & "," & picPreview.Top
 		
 		
 		Me.Refresh()
@@ -575,6 +580,7 @@ Public Class form1
 						Dim smallImage As Image = theImage.GetThumbnailImage(200, THUMBNAIL_MIN_SIZE, Nothing, Nothing)
 						
 						smallImage.Save(sdlgImage.FileName, GetImageFormat)
+						smallImage.Dispose()
 						
 					End With
 					strDesc = "Image successfully saved as thumbnail to " & sdlgImage.FileName
@@ -662,7 +668,7 @@ Public Class form1
 
     Private Sub cmnuiBackground_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmnuiBackground.Click
 		
-		Dim workingDir As String
+		Dim workingDir As String = GetSetting("XBMPSkins", "Settings", "WorkingDir")
 		pcLayout.Enabled = True
 
         With odlgImage
@@ -678,7 +684,9 @@ Public Class form1
             With pcLayout
                 .Width = 640
                 .Height = 480
+                Dim oldImage As Image = .Image
                 .Image = Image.FromFile(odlgImage.FileName)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 .SizeMode = PictureBoxSizeMode.Normal
                 .Top = 0
                 .Left = 0
@@ -716,7 +724,7 @@ Public Class form1
         Me.Refresh()
         Me.Invalidate()
         stbpPicDem.Text = "   " & picPreview.Width & "," & picPreview.Height
-        stbpPicXY.Text = "  " & picPreview.Top & "," & picPreview.Left
+        stbpPicXY.Text = "  " & picPreview.Left & "," & picPreview.Top
     End Sub
 
     Private Sub cmnuiSynopsis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmnuiSynopsis.Click
@@ -828,7 +836,7 @@ Public Class form1
                 Const saveXML As Boolean = True
 				
                 If saveXML Then
-                    Dim p As New XmlTextWriter(sdlgImage.FileName, Nothing)
+                    Using p As New XmlTextWriter(sdlgImage.FileName, Nothing)
 
                     p.Formatting = Formatting.Indented
                     ' There is no WriteStartDocument call, so the file has no XML declaration and
@@ -977,6 +985,7 @@ Public Class form1
                     p.WriteEndElement()
                     p.WriteEndElement()
                     p.Close()
+                    End Using
                     strDesc = "SKIN.XML successfully saved as " & sdlgImage.FileName
 				Else
 					pcLayout.Image.Save(sdlgImage.FileName, GetImageFormat)
