@@ -177,6 +177,7 @@ Partial Class form1
         'cmbFont
         '
         Me.cmbFont.BackColor = System.Drawing.SystemColors.Control
+        Me.cmbFont.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbFont.Items.AddRange(New Object() {"10", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24", "25", "26", "28", "30", "32", "34", "36", "38", "40"})
         Me.cmbFont.Location = New System.Drawing.Point(688, 454)
         Me.cmbFont.Name = "cmbFont"

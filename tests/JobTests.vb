@@ -95,6 +95,10 @@ Public Class JobTests
         PickRed(App.btnInfo)
         UI(Sub() App.trkInfo.Value = 10)
         UI(Sub() App.cmbFont.SelectedItem = "30")
+        ' Keys that would clear the size box leave a size of the list, which painting and saving read.
+        Click(App.cmbFont, 10, 10)
+        Xdo("windowfocus", UI(Function() App.Handle))
+        Xdo("key", "End", "BackSpace", "BackSpace", "Escape")
         Dim skin = SaveAs()
         ' Each of alpha, red, green and blue is written as two hex digits.
         Assert.Equal("0AFF0000", Text(skin, "/configuration/controls/preview/synopsis/infocol"))
