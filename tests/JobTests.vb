@@ -60,7 +60,7 @@ Public Class JobTests
         Assert.Equal("  101,101 W: 200 ", UI(Function() App.stbpSyn.Text))
         ' The synopsis texts are drawn inside the region.
         Assert.NotEqual(0, BrightPixels(App.pcLayout, inside))
-        ' So does its shortcut key.
+        ' Its shortcut key stores one too.
         Drag(App.pcLayout, 110, 100, 300, 200)
         UI(Sub() Press(App.mnuiPreviewRegion))
         Assert.Equal("  111,101 W: 190 ", UI(Function() App.stbpSyn.Text))
