@@ -482,11 +482,11 @@ Public Class form1
 
     Private Sub mnuiBackground_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuiBackground.Click
 		
-		Dim workingDir As String = GetSetting("XBMPSkins", "Settings", "WorkingDir")
+		Dim workingDir As String
 		pcLayout.Enabled = True
 
         With odlgImage
-            .InitialDirectory = GetSetting("XBMPSkins", "Settings", "WorkingDir")
+            workingDir = GetSetting("XBMPSkins", "Settings", "WorkingDir")
             .InitialDirectory = workingDir
             .FileName = "xb-bkg-*"
             .Filter = "JPEGs (*.jpg)|*.jpg;*.jpeg"
@@ -668,11 +668,11 @@ Public Class form1
 
     Private Sub cmnuiBackground_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmnuiBackground.Click
 		
-		Dim workingDir As String = GetSetting("XBMPSkins", "Settings", "WorkingDir")
+		Dim workingDir As String
 		pcLayout.Enabled = True
 
         With odlgImage
-            .InitialDirectory = GetSetting("XBMPSkins", "Settings", "WorkingDir")
+            workingDir = GetSetting("XBMPSkins", "Settings", "WorkingDir")
             .InitialDirectory = workingDir
             .FileName = "xb-bkg-*"
             .Filter = "JPEGs (*.jpg)|*.jpg;*.jpeg"
