@@ -27,11 +27,11 @@ Partial Class form1
         Me.btnSummary = New System.Windows.Forms.Button
         Me.btnInfo = New System.Windows.Forms.Button
         Me.btnNorm = New System.Windows.Forms.Button
-        Me.bntSel = New System.Windows.Forms.Button
+        Me.btnSel = New System.Windows.Forms.Button
         Me.trkInfo = New System.Windows.Forms.TrackBar
         Me.trkSum = New System.Windows.Forms.TrackBar
         Me.trkLNorm = New System.Windows.Forms.TrackBar
-        Me.trklSel = New System.Windows.Forms.TrackBar
+        Me.trkLSel = New System.Windows.Forms.TrackBar
         Me.cmbFont = New System.Windows.Forms.ComboBox
         Me.stbMain = New System.Windows.Forms.StatusBar
         Me.stbpXY = New System.Windows.Forms.StatusBarPanel
@@ -73,7 +73,7 @@ Partial Class form1
         CType(Me.trkInfo, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.trkSum, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.trkLNorm, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.trklSel, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.trkLSel, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.stbpXY, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.stbpPicXY, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.stbpPicDem, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -112,15 +112,15 @@ Partial Class form1
         Me.btnNorm.Text = "List  Norm"
         Me.ToolTip1.SetToolTip(Me.btnNorm, "Click To Set LIST NORMAL  Font Color")
         '
-        'bntSel
+        'btnSel
         '
-        Me.bntSel.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.bntSel.Location = New System.Drawing.Point(640, 354)
-        Me.bntSel.Name = "bntSel"
-        Me.bntSel.Size = New System.Drawing.Size(48, 100)
-        Me.bntSel.TabIndex = 42
-        Me.bntSel.Text = "List Sel"
-        Me.ToolTip1.SetToolTip(Me.bntSel, "Click To Set LIST SELECTED  Font Color")
+        Me.btnSel.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnSel.Location = New System.Drawing.Point(640, 354)
+        Me.btnSel.Name = "btnSel"
+        Me.btnSel.Size = New System.Drawing.Size(48, 100)
+        Me.btnSel.TabIndex = 42
+        Me.btnSel.Text = "List Sel"
+        Me.ToolTip1.SetToolTip(Me.btnSel, "Click To Set LIST SELECTED  Font Color")
         '
         'trkInfo
         '
@@ -161,18 +161,18 @@ Partial Class form1
         Me.ToolTip1.SetToolTip(Me.trkLNorm, "Change Text Alpha Value (Transperancy)")
         Me.trkLNorm.Value = 255
         '
-        'trklSel
+        'trkLSel
         '
-        Me.trklSel.LargeChange = 10
-        Me.trklSel.Location = New System.Drawing.Point(690, 348)
-        Me.trklSel.Maximum = 255
-        Me.trklSel.Name = "trklSel"
-        Me.trklSel.Orientation = System.Windows.Forms.Orientation.Vertical
-        Me.trklSel.Size = New System.Drawing.Size(45, 106)
-        Me.trklSel.TabIndex = 49
-        Me.trklSel.TickFrequency = 10
-        Me.ToolTip1.SetToolTip(Me.trklSel, "Change Text Alpha Value (Transperancy)")
-        Me.trklSel.Value = 255
+        Me.trkLSel.LargeChange = 10
+        Me.trkLSel.Location = New System.Drawing.Point(690, 348)
+        Me.trkLSel.Maximum = 255
+        Me.trkLSel.Name = "trkLSel"
+        Me.trkLSel.Orientation = System.Windows.Forms.Orientation.Vertical
+        Me.trkLSel.Size = New System.Drawing.Size(45, 106)
+        Me.trkLSel.TabIndex = 49
+        Me.trkLSel.TickFrequency = 10
+        Me.ToolTip1.SetToolTip(Me.trkLSel, "Change Text Alpha Value (Transperancy)")
+        Me.trkLSel.Value = 255
         '
         'cmbFont
         '
@@ -416,7 +416,7 @@ Partial Class form1
         Me.AutoScale = False
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(739, 524)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.cmbFont, Me.trklSel, Me.trkLNorm, Me.trkSum, Me.trkInfo, Me.stbMain, Me.picPreview, Me.pcLayout, Me.btnNorm, Me.bntSel, Me.btnInfo, Me.btnSummary, Me.Label1})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.cmbFont, Me.trkLSel, Me.trkLNorm, Me.trkSum, Me.trkInfo, Me.stbMain, Me.picPreview, Me.pcLayout, Me.btnNorm, Me.btnSel, Me.btnInfo, Me.btnSummary, Me.Label1})
         Me.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -432,7 +432,7 @@ Partial Class form1
         CType(Me.trkInfo, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.trkSum, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.trkLNorm, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.trklSel, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.trkLSel, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.stbpXY, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.stbpPicXY, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.stbpPicDem, System.ComponentModel.ISupportInitialize).EndInit()
@@ -443,7 +443,7 @@ Partial Class form1
     End Sub
     Friend WithEvents btnNorm As System.Windows.Forms.Button
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
-    Friend WithEvents bntSel As System.Windows.Forms.Button
+    Friend WithEvents btnSel As System.Windows.Forms.Button
     Friend WithEvents btnInfo As System.Windows.Forms.Button
     Friend WithEvents btnSummary As System.Windows.Forms.Button
     Friend WithEvents stbMain As System.Windows.Forms.StatusBar
@@ -465,7 +465,7 @@ Partial Class form1
     Friend WithEvents mnuiXMLSave As System.Windows.Forms.MenuItem
     Friend WithEvents mnuiAbout As System.Windows.Forms.MenuItem
     Friend WithEvents mnuiNew As System.Windows.Forms.MenuItem
-    Friend WithEvents trklSel As System.Windows.Forms.TrackBar
+    Friend WithEvents trkLSel As System.Windows.Forms.TrackBar
     Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuiExit As System.Windows.Forms.MenuItem
     Friend WithEvents mnuiExclude As System.Windows.Forms.MenuItem

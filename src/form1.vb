@@ -233,7 +233,7 @@ Public Class form1
 		Me.Invalidate()
 	End Sub
 	
-	Private Sub bntSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bntSel.Click
+	Private Sub btnSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSel.Click
         ColorDialog1.FullOpen = False
         ColorDialog1.ShowHelp = False
 		ColorDialog1.AnyColor = False
@@ -241,7 +241,7 @@ Public Class form1
 		
 		Dim clrHex As String
 		If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-			bntSel.BackColor = ColorDialog1.Color
+			btnSel.BackColor = ColorDialog1.Color
 			
 			'get the hexadecimal value of the color
 			Dim lngColour As Object = ColorDialog1.Color.ToArgb
@@ -440,10 +440,10 @@ Public Class form1
 			tnirC = btnNorm.BackColor.R
 			tnigC = btnNorm.BackColor.G
 			tnibC = btnNorm.BackColor.B
-			tsaC = trklSel.Value
-			tsrC = bntSel.BackColor.R
-			tsgC = bntSel.BackColor.G
-			tsbC = bntSel.BackColor.B
+			tsaC = trkLSel.Value
+			tsrC = btnSel.BackColor.R
+			tsgC = btnSel.BackColor.G
+			tsbC = btnSel.BackColor.B
 			txtNorm = New SolidBrush(Color.FromArgb(tniaC, tnirC, tnigC, tnibC))
 			txtSel = New SolidBrush(Color.FromArgb(tsaC, tsrC, tsgC, tsbC))
 			
@@ -797,23 +797,23 @@ Public Class form1
     ''' <summary>
     ''' ValueChanged repaints so form1_Paint picks up the new alpha.
     ''' </summary>
-    Private Sub trkInfo_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkInfo.ValueChanged
+    Private Sub trkInfo_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkInfo.ValueChanged
         Me.Refresh()
         Me.Invalidate()
     End Sub
 
-    Private Sub trkSum_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkSum.ValueChanged
+    Private Sub trkSum_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkSum.ValueChanged
         Me.Refresh()
         Me.Invalidate()
     End Sub
 
-    Private Sub trklNorm_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkLNorm.ValueChanged
+    Private Sub trkLNorm_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkLNorm.ValueChanged
         Me.Refresh()
         Me.Invalidate()
     End Sub
 
 
-    Private Sub trklSel_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trklSel.ValueChanged
+    Private Sub trkLSel_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkLSel.ValueChanged
         Me.Refresh()
         Me.Invalidate()
     End Sub
@@ -1026,7 +1026,7 @@ Public Class form1
         btnInfo.BackColor = System.Drawing.Color.Empty
         btnSummary.BackColor = System.Drawing.Color.Empty
         btnNorm.BackColor = System.Drawing.Color.Empty
-        bntSel.BackColor = System.Drawing.Color.Empty
+        btnSel.BackColor = System.Drawing.Color.Empty
         cmbFont.SelectedItem = "22"
         sRSX = 0
         sRSY = 0
@@ -1043,7 +1043,7 @@ Public Class form1
         ' The trackbars run 0..255, and 255 is fully opaque text.
         trkInfo.Value = 255
         trkLNorm.Value = 255
-        trklSel.Value = 255
+        trkLSel.Value = 255
         trkSum.Value = 255
         Me.Refresh()
     End Sub
