@@ -96,7 +96,7 @@ Public Class form1
     ''' mouse events running meanwhile.
     ''' </summary>
     Private Sub RunMain()
-        Dim x, y
+        Dim x, y As Integer
         ' Mono raises Load inside the first Visible = True, before the window is mapped; hiding
         ' first lets Show map it.
         Me.Hide()
@@ -110,11 +110,10 @@ Public Class form1
             ' Virtual keys 1, 2 and 4 are the left, right and middle mouse buttons.
             If (GetKeyState(1) And KEY_DOWN) Then
                 ' Left mouse down...set defaults
-                x = CStr(point.x)
-                y = CStr(point.y)
-                ' x and y are untyped and hold strings here, so these comparisons are late-bound
-                ' numeric ones. Both branches clamp the same way to the 640x480 layout area: a
-                ' cursor at 700,-5 shows as "640,0".
+                x = point.x
+                y = point.y
+                ' Both branches clamp the same way to the 640x480 layout area: a cursor at 700,-5
+                ' shows as "640,0".
                 If (x > 640) Then
                     x = 640
                 ElseIf (x < 0) Then
@@ -128,8 +127,8 @@ Public Class form1
                 stbpXY.Text = "  " & x & "," & y
             Else
                 ' Left mouse up
-                x = CStr(point.x)
-                y = CStr(point.y)
+                x = point.x
+                y = point.y
                 If (x > 640) Then
                     x = 640
                 ElseIf (x < 0) Then
@@ -218,15 +217,10 @@ Public Class form1
 		ColorDialog1.AnyColor = False
 		ColorDialog1.SolidColorOnly = True
 		
-		Dim clrHex As String
 		If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 			' The button's BackColor is where the colour is kept; form1_Paint reads its R, G and B
 			' from here.
 			btnNorm.BackColor = ColorDialog1.Color
-			
-			'get the hexadecimal value of the color
-			Dim lngColour As Object = ColorDialog1.Color.ToArgb
-			clrHex = Hex(lngColour)
 		End If
 		
 		Me.Refresh()
@@ -239,13 +233,8 @@ Public Class form1
 		ColorDialog1.AnyColor = False
 		ColorDialog1.SolidColorOnly = True
 		
-		Dim clrHex As String
 		If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 			btnSel.BackColor = ColorDialog1.Color
-			
-			'get the hexadecimal value of the color
-			Dim lngColour As Object = ColorDialog1.Color.ToArgb
-			clrHex = Hex(lngColour)
 		End If
 		
 		Me.Refresh()
@@ -257,13 +246,8 @@ Public Class form1
 		ColorDialog1.AnyColor = False
 		ColorDialog1.SolidColorOnly = True
 		
-		Dim clrHex As String
 		If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 			btnInfo.BackColor = ColorDialog1.Color
-			
-			'get the hexadecimal value of the color
-			Dim lngColour As Object = ColorDialog1.Color.ToArgb
-			clrHex = Hex(lngColour)
 		End If
 		
 		Me.Refresh()
@@ -275,13 +259,8 @@ Public Class form1
 		ColorDialog1.AnyColor = False
 		ColorDialog1.SolidColorOnly = True
 		
-		Dim clrHex As String
 		If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 			btnSummary.BackColor = ColorDialog1.Color
-			
-			'get the hexadecimal value of the color
-			Dim lngColour As Object = ColorDialog1.Color.ToArgb
-			clrHex = Hex(lngColour)
 			
 			
 			Me.Refresh()
@@ -331,7 +310,6 @@ Public Class form1
         ' dropRect matches the layout area, and a drop inside it stays where it is. Otherwise the
         ' last pointer delta is applied once more.
         If dropRect.Contains(picPreview.Bounds) Then
-            Dim dropText = "New Coordinates are " & picPreview.Left & " , " & picPreview.Top
             picPreview.Refresh()
             Me.Invalidate()
 
@@ -351,8 +329,6 @@ Public Class form1
 	    Private Sub pcLayout_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pcLayout.MouseDown
         If (GetKeyState(1) And KEY_DOWN) Then
             Me.Refresh()
-            pX = e.X
-            pY = e.X
             dX = 0
             dY = 0
             pX = e.X
@@ -449,9 +425,8 @@ Public Class form1
 			
 			g.DrawString("FILENAME SELECTED", New Font("Arial", CSng(cmbFont.SelectedItem - 7)), txtSel, renderRectList)
 			Dim x1, x2 As Object
-			Dim demustring, oy, oy2 As Object
+			Dim demustring, oy2 As Object
 			demustring = ""
-			oy = """ & Chr(13) & Chr(10) & """
 			' One row per font-size step of the region height: sRLH 220 at size 22 gives rows 1 to
 			' 10. Each pass adds one line break to demustring, so row n is drawn n lines below the
 			' selected line in the same rectangle.
@@ -545,8 +520,6 @@ Public Class form1
 
     Private Sub mnuiThumb_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuiThumb.Click
 		
-		Dim strDesc As String
-		
 		' pcLayout.Enabled is set by the background commands before their file dialog opens, so it
 		' does not prove an image is loaded. A missing image surfaces through the Catch below.
 		If (pcLayout.Enabled = False) Then
@@ -560,8 +533,6 @@ Public Class form1
 		End With
 		
 		If (sdlgImage.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
-			Dim theImage As Image
-			
 			Try
 				Const saveThumbnail As Boolean = True
 				
@@ -571,23 +542,20 @@ Public Class form1
 					With pcLayout
 						' Called for its resizing of pcLayout; the returned ratio is not used for
 						' the thumbnail size.
-						Dim aspectRatio As Double = CalculateAspectRatioAndSetDimensions()
+						CalculateAspectRatioAndSetDimensions()
 						Dim thumbWidth As Integer = 200
 						Dim thumbHeight As Integer = THUMBNAIL_MIN_SIZE
-						theImage = .Image
 						' The thumbnail is always 200x150, a 4:3 shape. Images of another shape
 						' are stretched to fit.
-						Dim smallImage As Image = theImage.GetThumbnailImage(200, THUMBNAIL_MIN_SIZE, Nothing, Nothing)
+						Dim smallImage As Image = .Image.GetThumbnailImage(thumbWidth, thumbHeight, Nothing, Nothing)
 						
 						smallImage.Save(sdlgImage.FileName, GetImageFormat)
 						smallImage.Dispose()
 						
 					End With
-					strDesc = "Image successfully saved as thumbnail to " & sdlgImage.FileName
 				Else
 					
 					pcLayout.Image.Save(sdlgImage.FileName, GetImageFormat)
-					strDesc = "Image successfully saved to " & sdlgImage.FileName
 				End If
 				
 				MessageBox.Show("Thumbnail Image successfully saved to " & sdlgImage.FileName, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -603,16 +571,13 @@ Public Class form1
     End Sub
 
     Private Sub mnuiExclude_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuiExclude.Click
-        Dim SomeBool As Boolean = True
-        Dim sender As MenuItem = mnuiExclude
         ' Toggles the check mark; mnuiXMLSave reads it to decide whether the preview block is
         ' written.
-        If sender.Checked = SomeBool Then
-            sender.Checked = False
+        If mnuiExclude.Checked Then
+            mnuiExclude.Checked = False
         Else
-            sender.Checked = True
+            mnuiExclude.Checked = True
         End If
-        sender = Nothing
     End Sub
 
     Private Sub mnuiPreviewRegion_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuiPreviewRegion.Click
@@ -820,7 +785,6 @@ Public Class form1
 
 	
     Private Sub mnuiXMLSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuiXMLSave.Click
-		Dim strDesc As String
 		Dim rows As Integer
 		
 		With sdlgImage
@@ -986,10 +950,8 @@ Public Class form1
                     p.WriteEndElement()
                     p.Close()
                     End Using
-                    strDesc = "SKIN.XML successfully saved as " & sdlgImage.FileName
 				Else
 					pcLayout.Image.Save(sdlgImage.FileName, GetImageFormat)
-					strDesc = "SKIN.XML successfully saved to " & sdlgImage.FileName
 				End If
 				
 				MessageBox.Show("SKIN.XML successfully saved to " & sdlgImage.FileName, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1012,8 +974,7 @@ Public Class form1
         savedSRL = 0
         pcLayout.Image = Nothing
         picPreview.SizeMode = PictureBoxSizeMode.Normal
-        ' CheckState.Unchecked is 0, so this sets Visible to False.
-        picPreview.Visible = CBool(System.Windows.Forms.CheckState.Unchecked)
+        picPreview.Visible = False
         picPreview.Top = 0
         picPreview.Left = 0
         picPreview.Height = 0
