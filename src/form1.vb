@@ -424,22 +424,22 @@ Public Class form1
 			txtSel = New SolidBrush(Color.FromArgb(tsaC, tsrC, tsgC, tsbC))
 			
 			g.DrawString("FILENAME SELECTED", New Font("Arial", CSng(cmbFont.SelectedItem - 7)), txtSel, renderRectList)
-			Dim x1, x2 As Object
-			Dim demustring, oy2 As Object
-			demustring = ""
+			Dim row, x2 As Object
+			Dim lineBreaks, lineBreak As Object
+			lineBreaks = ""
 			' One row per font-size step of the region height: sRLH 220 at size 22 gives rows 1 to
-			' 10. Each pass adds one line break to demustring, so row n is drawn n lines below the
+			' 10. Each pass adds one line break to lineBreaks, so row n is drawn n lines below the
 			' selected line in the same rectangle.
-			For x1 = 1 To sRLH / cmbFont.SelectedItem
+			For row = 1 To sRLH / cmbFont.SelectedItem
 				
-				' This loop leaves vbCrLf in oy2 whatever x1 is. The growing offset comes only
-				' from demustring.
-				For x2 = 0 To x1 - 1
-					oy2 = vbCrLf
+				' This loop leaves vbCrLf in lineBreak whatever row is. The growing offset comes only
+				' from lineBreaks.
+				For x2 = 0 To row - 1
+					lineBreak = vbCrLf
 				Next x2
-                demustring = demustring & oy2
-                g.DrawString(CStr(demustring & "FILENAME"), New Font("Arial", CSng(cmbFont.SelectedItem - 7)), txtNorm, renderRectList)
-			Next x1
+                lineBreaks = lineBreaks & lineBreak
+                g.DrawString(CStr(lineBreaks & "FILENAME"), New Font("Arial", CSng(cmbFont.SelectedItem - 7)), txtNorm, renderRectList)
+			Next row
 			
 			
 		End If
